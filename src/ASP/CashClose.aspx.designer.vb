@@ -5,6 +5,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class collection_cashclose_aspx
         Inherits Global.Collection_CashClose
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
