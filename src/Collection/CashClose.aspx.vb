@@ -79,10 +79,13 @@ Public Class Collection_CashClose
             lblStartDate.Text = "Previous Cash Close Time : <b> " & GenFun.GetDateString(dStartDate, "dd/MM/yyyy hh:mm:ss tt") & "</b>"
         End If
 
+        ' Print disables Save; a fresh entry enables it again unless the shift check disables it.
+        btSave.Enabled = True
         checkshift()
         ' Clearing the flag lets FillCurrency add the default currency again after a reload or
-        ' cancel.
+        ' cancel, and clearing the viewed serial gives it blank counts.
         ViewState("Added") = ""
+        hdnCashCloseSlNo.Value = ""
         Dim Dt As New DataTable
         ' Binding an empty table leaves only the header and footer, so the footer's currency
         ' picker exists for FillCurrency.
@@ -194,7 +197,7 @@ Public Class Collection_CashClose
                 ' repeater is rebound. DataBind recreates the grid controls and drops the posted
                 ' values, so ItemDataBound refills them from this table.
                 For i As Integer = 0 To rptItemSelection.Items.Count - 1
-                    If CType(rptItemSelection.Items(i).FindControl("hdnCurrencyCode"), HtmlInputHidden).Value = "" Then
+                    If CType(rptItemSelection.Items(i).FindControl("hdnCurrencyCode"), HtmlInputHidden).Value <> CType(e.Item.FindControl("ddlCurrency"), DropDownList).SelectedValue Then
                         CurrencyDr = SelectedCurrency.NewRow
                         CurrencyDr("CR_CODE") = CType(rptItemSelection.Items(i).FindControl("hdnCurrencyCode"), HtmlInputHidden).Value
                         CurrencyDr("CR_NAME") = CType(rptItemSelection.Items(i).FindControl("lblCurrency"), Label).Text

@@ -36,7 +36,7 @@ Namespace Cylaza.Sysatro.CAS.Core
         Public Function LoadCashCloseList(ByVal UserCode As String) As DataTable
             Return GetTable("SELECT m.cmc_slno, m.cmd_startdate, m.cmd_date, COALESCE(SUM(c.value), 0) AS tamount FROM cash_close m " &
                             "LEFT JOIN cash_close_denomination c ON c.cmc_slno = m.cmc_slno WHERE m.usercode = @p0 " &
-                            "GROUP BY m.cmc_slno ORDER BY m.cmc_slno DESC", UserCode)
+                            "GROUP BY m.cmc_slno ORDER BY m.cmd_date DESC", UserCode)
         End Function
 
         ''' <summary>The time of the user's last cash close; 1 Jan 1900 when there is none.</summary>
