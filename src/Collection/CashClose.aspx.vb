@@ -66,7 +66,6 @@ Public Class Collection_CashClose
 
     Public Sub LoadCashClose()
         Dim CashCloseBll As New CashCloseBLL
-        Dim CollectionBll As New CollectionBLL
         Dim GenFun As New GenFunction
         dStartDate = CashCloseBll.GetStartDate(Session("UserCode"))
         hdnStartDate.Value = dStartDate
@@ -107,7 +106,7 @@ Public Class Collection_CashClose
         If Not Shiftflag Is Nothing Then
             If Shiftflag <> "" Then
                 If Shiftflag = "Y" Then
-                    Dim dt As New DataTable
+                    Dim dt As DataTable
                     dt = CollectionBll.GetUserCashCloseBills(Session("UserCode"), "")
                     If Not dt Is Nothing Then
                         If dt.Rows.Count > 0 Then
@@ -177,15 +176,12 @@ Public Class Collection_CashClose
             _dtDenominations.Columns.Add("NCURRENCY")
             _dtDenominations.Columns.Add("NCOIN")
             _dtDenominations.Columns.Add("VALUE", GetType(Decimal))
-            Dim CashCloseBll As New CashCloseBLL
             If e.CommandName = "ShowCurrency" Then
                 CType(e.Item.FindControl("ddlCurrency"), DropDownList).Visible = True
                 CType(e.Item.FindControl("btnAdd"), Button).Visible = True
                 CType(e.Item.FindControl("lnkbtnShow"), LinkButton).Visible = False
                 CType(e.Item.FindControl("ddlCurrency"), DropDownList).Focus()
                 If rptItemSelection.Items.Count > 0 Then
-                    Dim grdDenominations As GridView
-                    grdDenominations = CType(rptItemSelection.Items(rptItemSelection.Items.Count - 1).FindControl("grdDenominations"), GridView)
                     ' Blur is fired again on every count box so their client handlers run after
                     ' the partial postback.
                     RunScript("$('[id*=""txtNoOfCurrency""],[id*=""txtNoOfCoin""]').blur();")
@@ -323,7 +319,6 @@ Public Class Collection_CashClose
             btnPrint.Visible = False
             Dim MenuPermittedDataTable As DataTable
             Dim MenuBll As New MenuBLL
-            MenuPermittedDataTable = New DataTable()
             MenuPermittedDataTable = MenuBll.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "CL", "S", "")
 
             ' Users with CL_EDIT_CASHCLOSE are sent to the separate edit view. Everyone else gets
@@ -393,7 +388,7 @@ Public Class Collection_CashClose
     End Sub
 
     Private Sub FillCurrency()
-        Dim Dt As New DataTable
+        Dim Dt As DataTable
         Dim CashCloseBll As New CashCloseBLL
         Dt = CashCloseBll.GetCurrency
         Dim ddlCurrency As DropDownList
@@ -418,7 +413,6 @@ Public Class Collection_CashClose
             Dim CmdEv As New CommandEventArgs(btnAdd.CommandName, btnAdd.CommandArgument)
             Dim CmdRepEv As New RepeaterCommandEventArgs(rptItemSelection.Controls(rptItemSelection.Controls.Count - 1), btnAdd, CmdEv)
             rptItemSelection_ItemCommand(btnAdd, CmdRepEv)
-            Ev = Nothing
 
         End If
     End Sub
@@ -434,7 +428,7 @@ Public Class Collection_CashClose
             divView.Visible = True
             btnView.Visible = False
             spnStartDate.Visible = False
-            Dim dt As New DataTable
+            Dim dt As DataTable
             Dim CashCloseBll As New CashCloseBLL
             dt = CashCloseBll.LoadCashCloseList(Session("UserCode"))
             If dt.Rows.Count > 0 Then
@@ -444,7 +438,6 @@ Public Class Collection_CashClose
             Else
                 grdCashClose.DataSource = Nothing
                 grdCashClose.DataBind()
-                Dim GenFun As New GenFunction
                 RunScript("ShowError('Warning','No Data Found.');")
                 Return False
             End If
