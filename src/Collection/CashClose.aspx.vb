@@ -324,9 +324,9 @@ Public Class Collection_CashClose
             ' Users with CL_EDIT_CASHCLOSE are sent to the separate edit view. Everyone else gets
             ' the read-only list on this page.
             If MenuPermittedDataTable.Select("CMENU_UNIQUEID='CL_EDIT_CASHCLOSE'").Length > 0 Then
-                Dim spnModule As String = Request("Module")
+                Dim moduleCode As String = Request("Module")
                 ' Module=CL is passed on only when it arrived on this request.
-                If spnModule = "CL" Then
+                If moduleCode = "CL" Then
                     Response.Redirect("CashCloseView.aspx?mode=E&Module=CL")
                 Else
                     Response.Redirect("CashCloseView.aspx?mode=E")
@@ -408,8 +408,8 @@ Public Class Collection_CashClose
             ' the button would raise and calls the handler directly, so the default currency's
             ' denomination grid shows without any user action. The call has an effect only when
             ' btnAdd's CommandName is "Add".
-            Dim Ev As Control = rptItemSelection.Controls(rptItemSelection.Controls.Count - 1).Controls(0)
-            btnAdd = CType(Ev.FindControl("btnAdd"), Button)
+            Dim FooterControl As Control = rptItemSelection.Controls(rptItemSelection.Controls.Count - 1).Controls(0)
+            btnAdd = CType(FooterControl.FindControl("btnAdd"), Button)
             Dim CmdEv As New CommandEventArgs(btnAdd.CommandName, btnAdd.CommandArgument)
             Dim CmdRepEv As New RepeaterCommandEventArgs(rptItemSelection.Controls(rptItemSelection.Controls.Count - 1), btnAdd, CmdEv)
             rptItemSelection_ItemCommand(btnAdd, CmdRepEv)
