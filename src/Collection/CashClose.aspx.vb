@@ -511,7 +511,7 @@ Public Class Collection_CashClose
                     ' example, Val("") = 0 and Val("12abc") = 12, so empty count boxes are saved
                     ' as zero.
                     DenominationDto.DenominationValue = Val(CType(grdDenominations.Rows(grdRowNo).FindControl("hdnDemnValue"), HtmlInputHidden).Value)
-                    DenominationDto.DenominatioType = CType(grdDenominations.Rows(grdRowNo).FindControl("hdnDemnType"), HtmlInputHidden).Value
+                    DenominationDto.DenominationType = CType(grdDenominations.Rows(grdRowNo).FindControl("hdnDemnType"), HtmlInputHidden).Value
                     DenominationDto.NoOfCoin = Val(CType(grdDenominations.Rows(grdRowNo).FindControl("txtNoOfCoin"), HtmlInputText).Value)
                     DenominationDto.NoOfCurrency = Val(CType(grdDenominations.Rows(grdRowNo).FindControl("txtNoOfCurrency"), HtmlInputText).Value)
                     DenominationList.Add(DenominationDto)
@@ -528,7 +528,7 @@ Public Class Collection_CashClose
 
 
 
-            CashCloseDto.DenomintionList = DenominationList
+            CashCloseDto.DenominationList = DenominationList
             CashCloseDto.StartDate = dStartDate
             CashCloseDto.UserCode = Session("UserCode")
             CashCloseDto.MultiHospitalCode = Session("HoCode")

@@ -60,7 +60,7 @@ Namespace Cylaza.Sysatro.CAS.Core
             Using Con = Connect(), Tran = Con.BeginTransaction()
                 Dim SlNo = Command(Con, "INSERT INTO cash_close (usercode, hocode, cmd_startdate, cmd_date) VALUES (@p0, @p1, @p2, @p3) RETURNING cmc_slno",
                                    {CashClose.UserCode, CashClose.MultiHospitalCode, StartDate, Date.Now}).ExecuteScalar()
-                For Each Denomination In CashClose.DenomintionList
+                For Each Denomination In CashClose.DenominationList
                     Command(Con, "INSERT INTO cash_close_denomination (cmc_slno, cdn_slno, ncurrency, ncoin, value) VALUES (@p0, @p1, @p2, @p3, @p4)",
                             {SlNo, Denomination.DenominationSerial, Denomination.NoOfCurrency, Denomination.NoOfCoin,
                              Denomination.DenominationValue * (Denomination.NoOfCurrency + Denomination.NoOfCoin)}).ExecuteNonQuery()

@@ -4,7 +4,7 @@ Namespace Cylaza.Sysatro.CAS.Domain
     ''' when the page showed no start-date entry.
     ''' </summary>
     Public Class CashCloseDto
-        Public Property DenomintionList As List(Of DenominationDto)
+        Public Property DenominationList As List(Of DenominationDto)
         Public Property StartDate As Date
         Public Property UserCode As String
         Public Property MultiHospitalCode As String

@@ -6,7 +6,7 @@ Namespace Cylaza.Sysatro.CAS.Domain
     Public Class DenominationDto
         Public Property DenominationSerial As Integer
         Public Property DenominationValue As Decimal
-        Public Property DenominatioType As String
+        Public Property DenominationType As String
         Public Property NoOfCoin As Integer
         Public Property NoOfCurrency As Integer
     End Class
